@@ -52,7 +52,7 @@ Public Class frmUpdateVersion
 
         Try
             myWebClient.DownloadFile("Http://updates.example/ResourceCenter/VersionUpdateForGlobal.xml", LocalDirectory & "/VersionUpdateForGlobal.xml")
-            If File.Exists(LocalDirectory & "/VersionUpdateForGlobal.Xml") Then
+            If File.Exists(LocalDirectory & "/VersionUpdateForGlobal.xml") Then
                 Dim obj As Object = Nothing
                 Dim fs As FileStream = Nothing
                 Dim xs As New XmlSerializer(GetType(VersionUpdateForGlobal))
