@@ -47,6 +47,15 @@ Public Class UpdateTests
         Return form
     End Function
 
+    ' Runs the UI thread's messages until the condition holds, for 20 seconds at most.
+    Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        While Not condition() AndAlso Now < until
+            Application.DoEvents()
+            Thread.Sleep(50)
+        End While
+    End Sub
+
     <Fact>
     Sub ShowsInstalledVersion()
         Prepare("3.2.1.0", False)
@@ -96,11 +105,7 @@ Public Class UpdateTests
         File.WriteAllBytes(Path.Combine(Served, "Big.bin"), New Byte(5 * 1024 - 1) {})
         Prepare("3.2.1.1", False, "Big.bin")
         Dim form As frmUpdateVersion = ShowUpdate()
-        Dim until As Date = Now.AddSeconds(5)
-        While form.Controls("lblDownLoadSize").Text <> "5 KB" AndAlso Now < until
-            Application.DoEvents()
-            Thread.Sleep(50)
-        End While
+        WaitFor(Function() form.Controls("lblDownLoadSize").Text = "5 KB")
         Assert.Equal("5 KB", form.Controls("lblDownLoadSize").Text)
     End Sub
 
@@ -108,10 +113,7 @@ Public Class UpdateTests
     Sub SplashRunsUpdateThenHandsOverToMainProgram()
         Prepare("3.2.1.0", True)
         Application.Run(New SplashScreen())
-        Dim until As Date = Now.AddSeconds(20)
-        While Not File.Exists("HandedOver.txt") AndAlso Now < until
-            Thread.Sleep(100)
-        End While
+        WaitFor(Function() File.Exists("HandedOver.txt"))
         Assert.True(File.Exists("HandedOver.txt"))
     End Sub
 End Class
