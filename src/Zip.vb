@@ -4,7 +4,8 @@ Public Module Zip
     Public Sub UnZip(ByVal zipFileName As String, ByVal folder As String)
         Using archive As ZipArchive = ZipFile.OpenRead(zipFileName)
             For Each entry As ZipArchiveEntry In archive.Entries
-                Dim target As String = Path.Combine(folder, entry.FullName)
+                Dim target As String = Path.GetFullPath(Path.Combine(folder, entry.FullName))
+                If Not target.StartsWith(Path.GetFullPath(folder & "/")) Then Continue For
                 Directory.CreateDirectory(Path.GetDirectoryName(target))
                 If entry.Name <> String.Empty Then entry.ExtractToFile(target, True)
             Next

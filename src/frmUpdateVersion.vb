@@ -38,7 +38,6 @@ Public Class frmUpdateVersion
             ass = Nothing
             mCurrentVersion = currentVersion(1)
         End If
-        Control.CheckForIllegalCrossThreadCalls = False
         Dim BackgroundThread As New Thread(New ThreadStart(AddressOf UpdateVersion))
         BackgroundThread.Start()
     End Sub
@@ -60,12 +59,14 @@ Public Class frmUpdateVersion
                 obj = xs.Deserialize(fs)
                 fs.Close()
                 Dim version As VersionUpdateForGlobal = CType(obj, VersionUpdateForGlobal)
-                If version.NewVersion > mCurrentVersion Then
+                If mCurrentVersion = String.Empty OrElse New Version(version.NewVersion) > New Version(mCurrentVersion) Then
                     For Each newFile As VersionUpdateForGlobal.UpdateFile In version.NewVersionFileCollection
-                        If Not File.Exists(LocalDirectory & "/" & newFile.FileName) Then
-                            lblNewVersion.Text = version.NewVersion
-                            lblFileName.Text = newFile.FileName
-                            lblFileSize.Text = newFile.Size.ToString("d") & " KB"
+                        If Not File.Exists(LocalDirectory & "/" & newFile.FileName) AndAlso Path.GetFullPath(LocalDirectory & "/" & newFile.FileName).StartsWith(Path.GetFullPath(LocalDirectory & "/")) Then
+                            Me.Invoke(Sub()
+                                          lblNewVersion.Text = version.NewVersion
+                                          lblFileName.Text = newFile.FileName
+                                          lblFileSize.Text = newFile.Size.ToString("d") & " KB"
+                                      End Sub)
                             CurrentDownLoadFile = newFile.FileName
                             myWebClient.DownloadFile("http://updates.example/ResourceCenter/" & newFile.FileName, LocalDirectory & "/" & newFile.FileName)
                             If newFile.FileName.EndsWith(".zip") Then
@@ -79,7 +80,7 @@ Public Class frmUpdateVersion
                     Next
                 End If
             End If
-            Me.DialogResult = DialogResult.OK
+            Me.Invoke(Sub() Me.DialogResult = DialogResult.OK)
         Catch ex As Exception
             MsgBox(Resources.GetString("Message_Sorry_error_happened_when_updating_version__77_1") & ex.Message)
             End

@@ -43,7 +43,12 @@ Public Class UpdateTests
 
     Shared Function ShowUpdate() As frmUpdateVersion
         Dim form As New frmUpdateVersion()
+        Dim offUIThread As Boolean
+        Dim check As EventHandler = Sub() offUIThread = offUIThread OrElse form.InvokeRequired
+        AddHandler form.Controls("lblFileName").TextChanged, check
+        AddHandler form.FormClosing, Sub() check(Nothing, Nothing)
         Assert.Equal(DialogResult.OK, form.ShowDialog())
+        Assert.False(offUIThread)
         Return form
     End Function
 
@@ -68,7 +73,9 @@ Public Class UpdateTests
     Sub DownloadsMissingFilesOnlyWhenVersionIsNewer()
         File.WriteAllText(Path.Combine(Served, "New.txt"), "new")
         File.WriteAllText(Path.Combine(Served, "Kept.txt"), "new")
-        Prepare("3.2.1.1", True, "New.txt", "Kept.txt")
+        Dim outside As String = Path.Combine("..", Path.GetRandomFileName())
+        File.WriteAllText(Path.Combine(Served, outside), "new")
+        Prepare("3.2.1.1", True, "New.txt", "Kept.txt", outside)
         File.WriteAllText("Kept.txt", "old")
         Dim form As frmUpdateVersion = ShowUpdate()
         Assert.Equal("new", File.ReadAllText("New.txt"))
@@ -76,16 +83,22 @@ Public Class UpdateTests
         Assert.Equal("3.2.1.1", form.Controls("lblNewVersion").Text)
         Assert.Equal("New.txt", form.Controls("lblFileName").Text)
         Assert.Equal("2 KB", form.Controls("lblFileSize").Text)
+        Assert.False(File.Exists(outside))
 
         Prepare("3.2.1.0", True, "New.txt")
         ShowUpdate()
         Assert.False(File.Exists("New.txt"))
+
+        Prepare("10.0.0.0", True, "New.txt")
+        ShowUpdate()
+        Assert.True(File.Exists("New.txt"))
     End Sub
 
     <Fact>
     Sub UnpacksZipOverOlderFilesAndDeletesBrokenZip()
+        Dim outside As String = "../" & Path.GetRandomFileName()
         Using archive As ZipArchive = ZipFile.Open(Path.Combine(Served, "Package.zip"), ZipArchiveMode.Create)
-            For Each name As String In {"Old.txt", "Docs/Notes.txt"}
+            For Each name As String In {"Old.txt", "Docs/Notes.txt", outside}
                 Using writer As New StreamWriter(archive.CreateEntry(name).Open())
                     writer.Write("new")
                 End Using
@@ -97,6 +110,7 @@ Public Class UpdateTests
         ShowUpdate()
         Assert.Equal("new", File.ReadAllText("Old.txt"))
         Assert.Equal("new", File.ReadAllText(Path.Combine("Docs", "Notes.txt")))
+        Assert.False(File.Exists(outside))
         Assert.False(File.Exists("Broken.zip"))
     End Sub
 
