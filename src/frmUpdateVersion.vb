@@ -30,10 +30,8 @@ Public Class frmUpdateVersion
             End If
             File.Copy("ValtaTec.ResourceManager.exe", "ValtaTec.ResourceManager1.exe", True)
             Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("ValtaTec.ResourceManager1.exe")
-            Dim assName As String = ass.FullName
-            Dim AssemnlyName() As String = assName.Split(","c)
-            Dim assNameTemp As String = AssemnlyName(1)
-            Dim currentVersion() As String = assNameTemp.Split("="c)
+            Dim assemblyNameParts() As String = ass.FullName.Split(","c)
+            Dim currentVersion() As String = assemblyNameParts(1).Split("="c)
             lblCurrentVersion.Text = currentVersion(1)
             ass = Nothing
             mCurrentVersion = currentVersion(1)
