@@ -50,13 +50,10 @@ Public Class frmUpdateVersion
         Try
             myWebClient.DownloadFile("Http://updates.example/ResourceCenter/VersionUpdateForGlobal.xml", LocalDirectory & "/VersionUpdateForGlobal.xml")
             If File.Exists(LocalDirectory & "/VersionUpdateForGlobal.xml") Then
-                Dim obj As Object = Nothing
-                Dim fs As FileStream = Nothing
                 Dim xs As New XmlSerializer(GetType(VersionUpdateForGlobal))
-                fs = New FileStream(LocalDirectory & "/VersionUpdateForGlobal.xml", FileMode.Open)
-                obj = xs.Deserialize(fs)
+                Dim fs As New FileStream(LocalDirectory & "/VersionUpdateForGlobal.xml", FileMode.Open)
+                Dim version As VersionUpdateForGlobal = CType(xs.Deserialize(fs), VersionUpdateForGlobal)
                 fs.Close()
-                Dim version As VersionUpdateForGlobal = CType(obj, VersionUpdateForGlobal)
                 If mCurrentVersion = String.Empty OrElse New Version(version.NewVersion) > New Version(mCurrentVersion) Then
                     For Each newFile As VersionUpdateForGlobal.UpdateFile In version.NewVersionFileCollection
                         If Not File.Exists(LocalDirectory & "/" & newFile.FileName) AndAlso Path.GetFullPath(LocalDirectory & "/" & newFile.FileName).StartsWith(Path.GetFullPath(LocalDirectory & "/")) Then
