@@ -86,8 +86,8 @@ Public Class frmUpdateVersion
         If Not File.Exists(CurrentDownLoadFile) Then
             lblDownLoadSize.Text = String.Empty
         Else
-            Dim DArray As New FileInfo(CurrentDownLoadFile)
-            lblDownLoadSize.Text = CType((DArray.Length / 1024), Int32).ToString() & " KB"
+            Dim downLoadFileInfo As New FileInfo(CurrentDownLoadFile)
+            lblDownLoadSize.Text = CType(downLoadFileInfo.Length / 1024, Int32).ToString() & " KB"
         End If
     End Sub
 
