@@ -36,7 +36,7 @@ Partial Class frmUpdateVersion
         Me.lblFileName = New System.Windows.Forms.Label
         Me.lblFileSize = New System.Windows.Forms.Label
         Me.lblDownLoadSize = New System.Windows.Forms.Label
-        Me.Label2 = New System.Windows.Forms.Label
+        Me.lblDownLoadSizeCaption = New System.Windows.Forms.Label
         Me.SuspendLayout()
         '
         'ProgressBar1
@@ -108,18 +108,18 @@ Partial Class frmUpdateVersion
         Me.lblDownLoadSize.ForeColor = System.Drawing.SystemColors.Desktop
         Me.lblDownLoadSize.Name = "lblDownLoadSize"
         '
-        'Label2
+        'lblDownLoadSizeCaption
         '
-        resources.ApplyResources(Me.Label2, "Label2")
-        Me.Label2.ForeColor = System.Drawing.Color.Navy
-        Me.Label2.Name = "Label2"
+        resources.ApplyResources(Me.lblDownLoadSizeCaption, "lblDownLoadSizeCaption")
+        Me.lblDownLoadSizeCaption.ForeColor = System.Drawing.Color.Navy
+        Me.lblDownLoadSizeCaption.Name = "lblDownLoadSizeCaption"
         '
         'frmUpdateVersion
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.lblDownLoadSize)
-        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.lblDownLoadSizeCaption)
         Me.Controls.Add(Me.lblFileSize)
         Me.Controls.Add(Me.lblFileName)
         Me.Controls.Add(Me.lblNewVersion)
@@ -148,5 +148,5 @@ Partial Class frmUpdateVersion
     Friend WithEvents lblFileName As System.Windows.Forms.Label
     Friend WithEvents lblFileSize As System.Windows.Forms.Label
     Friend WithEvents lblDownLoadSize As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblDownLoadSizeCaption As System.Windows.Forms.Label
 End Class
